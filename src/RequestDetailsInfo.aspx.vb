@@ -99,9 +99,9 @@ Namespace ASP
         End Function
 
         Private Shared Function WideRowCaption(ByVal text As String) As String
-            ' The value cell spans three columns, so caption plus value fills the four columns of
-            ' a row that has two pairs. For example, Amount and Is Processed in the deposit views
-            ' give 1 + 3 = 4.
+            ' The value cell spans three columns, so caption plus value (1 + 3) fills the four
+            ' columns of a row that has two pairs, such as Amount and Is Processed in the
+            ' inter-bank and intra-bank views.
             Return "</td></tr><tr><td style=""text-align: left;"">" & text & "</td><td colspan=""3"">"
         End Function
 
